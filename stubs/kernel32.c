@@ -20,7 +20,7 @@ static char *trim(char *s)
 int GetPrivateProfileStringA(const char *section, const char *key, const char *def,
                              char *buf, int size, const char *file)
 {
-    char path[4096], line[4096], *p, *end;
+    char path[4096], line[4096], *p, *end, *v;
     const char *value = def;
     int in_section = 0, n;
     FILE *f;
@@ -37,7 +37,14 @@ int GetPrivateProfileStringA(const char *section, const char *key, const char *d
         } else if (in_section && (end = strchr(p, '=')) != NULL) {
             *end = '\0';
             if (strcasecmp(trim(p), key) == 0) {
-                value = trim(end + 1);
+                v = trim(end + 1);
+                n = (int)strlen(v);
+                /* As on Windows, one pair of single or double quotes around the value is dropped. */
+                if (n > 1 && (*v == '"' || *v == '\'') && v[n - 1] == *v) {
+                    v[n - 1] = '\0';
+                    v++;
+                }
+                value = v;
                 break;
             }
         }
