@@ -14,8 +14,8 @@ Partial Friend Class frmMain
         TopMost = True
 
         ' Width and height only feed the edge checks below; the form keeps its designer size.
-        iWidth = Val(CStr(AppGetSettingLong("Startup", "Width", APP_STD_WIDTH)))
-        iHeight = Val(CStr(AppGetSettingLong("Startup", "Height", APP_STD_HEIGHT)))
+        iWidth = AppGetSettingLong("Startup", "Width", APP_STD_WIDTH)
+        iHeight = AppGetSettingLong("Startup", "Height", APP_STD_HEIGHT)
 
         ' Default centres on the primary screen, e.g. 1080 / 2 - 100 / 2 = 490.
         iTop = AppGetSettingLong("Startup", "Top", System.Windows.Forms.Screen.PrimaryScreen.Bounds.Height / 2 - Me.Height / 2)
