@@ -86,13 +86,13 @@ Partial Friend Class frmMain
 
 	Private Sub Timer2_Tick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Timer2.Tick
 
-		Dim iStatus As String = ""
+		Dim sStatus As String = ""
 
 		'Read from the *.ini file whether we must quit
-		GetIniData(My.Application.Info.DirectoryPath & "\RecordingIcon.txt", "Control", "Recording", iStatus)
+		GetIniData(My.Application.Info.DirectoryPath & "\RecordingIcon.txt", "Control", "Recording", sStatus)
 
 		' Any value but ON quits, including a missing file or key.
-		If iStatus <> "ON" Then
+		If sStatus <> "ON" Then
 			End
 
 		End If
