@@ -159,13 +159,13 @@ Fehlerbehandlung:
 		End If
 	End Sub
 
-	Sub GetIniData(ByRef sIniFileName As String, ByRef Section As String, ByRef Value As String, ByRef sStringVal As String)
+	Sub GetIniData(ByRef sIniFileName As String, ByRef Section As String, ByRef Key As String, ByRef sStringVal As String)
 		Dim lReturnCode As Integer
 
 		sStringVal = Space(100)
 		Do
 
-			lReturnCode = GetPrivateProfileString(Section, Value, "Not Found", sStringVal, Len(sStringVal), sIniFileName)
+			lReturnCode = GetPrivateProfileString(Section, Key, "Not Found", sStringVal, Len(sStringVal), sIniFileName)
 			' A return of size minus one means the value may be cut off, so retry with 100 more
 			' characters: 99 from a 100-char buffer leads to 200.
 			If lReturnCode = Len(sStringVal) - 1 Then
